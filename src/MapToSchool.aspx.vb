@@ -1,0 +1,5 @@
+Partial Class MapToSchool
+    Inherits System.Web.UI.Page
+
+
+End Class
