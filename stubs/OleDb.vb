@@ -1,0 +1,271 @@
+' Stand-in for System.Data.OleDb (the ACE OLE DB provider for Microsoft Access files), which Mono
+' does not implement. It hands the work to SQLite through Mono.Data.Sqlite: the connection string's
+' Data Source names an SQLite file and its other keys are ignored, Access's "SELECT TOP n" becomes
+' "LIMIT n", and parameters bind by position as in OLE DB. OleDbSqlDataSource stands in for the
+' provider's registration, so that asp:SqlDataSource (mapped to it in web.config) finds the factory.
+Imports System.Data.Common
+Imports System.Text.RegularExpressions
+Imports Mono.Data.Sqlite
+
+Namespace System.Data.OleDb
+
+    Public Class OleDbConnection
+        Inherits DbConnection
+
+        Friend ReadOnly Sqlite As New SqliteConnection()
+        Private Given As String
+
+        Public Sub New()
+        End Sub
+
+        Public Sub New(ByVal connectionString As String)
+            Me.ConnectionString = connectionString
+        End Sub
+
+        Public Overrides Property ConnectionString As String
+            Get
+                Return Given
+            End Get
+            Set(ByVal value As String)
+                Given = value
+                Dim Keys As New DbConnectionStringBuilder()
+                Keys.ConnectionString = value
+                Dim File As Object = Nothing
+                Keys.TryGetValue("Data Source", File)
+                Sqlite.ConnectionString = "Data Source=" & CStr(File)
+            End Set
+        End Property
+
+        Public Overrides ReadOnly Property Database As String
+            Get
+                Return Sqlite.Database
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property DataSource As String
+            Get
+                Return Sqlite.DataSource
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property ServerVersion As String
+            Get
+                Return Sqlite.ServerVersion
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property State As ConnectionState
+            Get
+                Return Sqlite.State
+            End Get
+        End Property
+
+        Public Overrides Sub ChangeDatabase(ByVal databaseName As String)
+            Sqlite.ChangeDatabase(databaseName)
+        End Sub
+
+        Public Overrides Sub Open()
+            Sqlite.Open()
+        End Sub
+
+        Public Overrides Sub Close()
+            Sqlite.Close()
+        End Sub
+
+        Protected Overrides Function BeginDbTransaction(ByVal isolationLevel As IsolationLevel) As DbTransaction
+            Return Sqlite.BeginTransaction(isolationLevel)
+        End Function
+
+        Protected Overrides Function CreateDbCommand() As DbCommand
+            Return New OleDbCommand(Nothing, Me)
+        End Function
+    End Class
+
+    Public Class OleDbCommand
+        Inherits DbCommand
+
+        Private ReadOnly Sqlite As New SqliteCommand()
+        Private Conn As OleDbConnection
+
+        Public Sub New()
+        End Sub
+
+        Public Sub New(ByVal cmdText As String, ByVal connection As OleDbConnection)
+            CommandText = cmdText
+            Me.Connection = connection
+        End Sub
+
+        ''' <summary>
+        ''' "SELECT TOP 50 a FROM t ORDER BY b" is kept as "SELECT a FROM t ORDER BY b LIMIT 50".
+        ''' </summary>
+        Public Overrides Property CommandText As String
+            Get
+                Return Sqlite.CommandText
+            End Get
+            Set(ByVal value As String)
+                Dim Top As Match = Regex.Match(If(value, ""), "^\s*SELECT\s+TOP\s+(\d+)\s", RegexOptions.IgnoreCase)
+                If Top.Success Then value = "SELECT " & value.Substring(Top.Length) & " LIMIT " & Top.Groups(1).Value
+                Sqlite.CommandText = value
+            End Set
+        End Property
+
+        Public Shadows Property Connection As OleDbConnection
+            Get
+                Return Conn
+            End Get
+            Set(ByVal value As OleDbConnection)
+                Conn = value
+                Sqlite.Connection = If(value Is Nothing, Nothing, value.Sqlite)
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' SQLite takes each "?" in turn from this list, whatever name a parameter was given.
+        ''' </summary>
+        Public Shadows ReadOnly Property Parameters As SqliteParameterCollection
+            Get
+                Return Sqlite.Parameters
+            End Get
+        End Property
+
+        Protected Overrides Property DbConnection As DbConnection
+            Get
+                Return Conn
+            End Get
+            Set(ByVal value As DbConnection)
+                Connection = CType(value, OleDbConnection)
+            End Set
+        End Property
+
+        Protected Overrides ReadOnly Property DbParameterCollection As DbParameterCollection
+            Get
+                Return Sqlite.Parameters
+            End Get
+        End Property
+
+        Protected Overrides Property DbTransaction As DbTransaction
+            Get
+                Return Sqlite.Transaction
+            End Get
+            Set(ByVal value As DbTransaction)
+                Sqlite.Transaction = CType(value, SqliteTransaction)
+            End Set
+        End Property
+
+        Public Overrides Property CommandTimeout As Integer
+            Get
+                Return Sqlite.CommandTimeout
+            End Get
+            Set(ByVal value As Integer)
+                Sqlite.CommandTimeout = value
+            End Set
+        End Property
+
+        Public Overrides Property CommandType As CommandType
+            Get
+                Return Sqlite.CommandType
+            End Get
+            Set(ByVal value As CommandType)
+                Sqlite.CommandType = value
+            End Set
+        End Property
+
+        Public Overrides Property DesignTimeVisible As Boolean
+            Get
+                Return Sqlite.DesignTimeVisible
+            End Get
+            Set(ByVal value As Boolean)
+                Sqlite.DesignTimeVisible = value
+            End Set
+        End Property
+
+        Public Overrides Property UpdatedRowSource As UpdateRowSource
+            Get
+                Return Sqlite.UpdatedRowSource
+            End Get
+            Set(ByVal value As UpdateRowSource)
+                Sqlite.UpdatedRowSource = value
+            End Set
+        End Property
+
+        Public Overrides Sub Cancel()
+            Sqlite.Cancel()
+        End Sub
+
+        Public Overrides Sub Prepare()
+            Sqlite.Prepare()
+        End Sub
+
+        Protected Overrides Function CreateDbParameter() As DbParameter
+            Return Sqlite.CreateParameter()
+        End Function
+
+        Protected Overrides Function ExecuteDbDataReader(ByVal behavior As CommandBehavior) As DbDataReader
+            Return Sqlite.ExecuteReader(behavior)
+        End Function
+
+        Public Overrides Function ExecuteNonQuery() As Integer
+            Return Sqlite.ExecuteNonQuery()
+        End Function
+
+        Public Overrides Function ExecuteScalar() As Object
+            Return Sqlite.ExecuteScalar()
+        End Function
+    End Class
+
+    Public Class OleDbDataAdapter
+        Inherits DbDataAdapter
+
+        Public Sub New()
+        End Sub
+
+        Public Sub New(ByVal selectCommandText As String, ByVal selectConnection As OleDbConnection)
+            SelectCommand = New OleDbCommand(selectCommandText, selectConnection)
+        End Sub
+
+        Public Shadows Property SelectCommand As OleDbCommand
+            Get
+                Return CType(MyBase.SelectCommand, OleDbCommand)
+            End Get
+            Set(ByVal value As OleDbCommand)
+                MyBase.SelectCommand = value
+            End Set
+        End Property
+    End Class
+
+    Public Class OleDbFactory
+        Inherits DbProviderFactory
+
+        Public Shared ReadOnly Instance As New OleDbFactory()
+
+        Public Overrides Function CreateConnection() As DbConnection
+            Return New OleDbConnection()
+        End Function
+
+        Public Overrides Function CreateCommand() As DbCommand
+            Return New OleDbCommand()
+        End Function
+
+        Public Overrides Function CreateParameter() As DbParameter
+            Return New SqliteParameter()
+        End Function
+
+        Public Overrides Function CreateDataAdapter() As DbDataAdapter
+            Return New OleDbDataAdapter()
+        End Function
+    End Class
+
+    ''' <summary>
+    ''' Mono looks provider names up in a built-in table that web.config cannot extend for
+    ''' System.Data.OleDb; this control answers that name itself.
+    ''' </summary>
+    Public Class OleDbSqlDataSource
+        Inherits Global.System.Web.UI.WebControls.SqlDataSource
+
+        Protected Overrides Function GetDbProviderFactory() As DbProviderFactory
+            If ProviderName = "System.Data.OleDb" Then Return OleDbFactory.Instance
+            Return MyBase.GetDbProviderFactory()
+        End Function
+    End Class
+
+End Namespace
