@@ -119,12 +119,9 @@ Namespace System.Data.OleDb
             End Set
         End Property
 
-        ''' <summary>
-        ''' SQLite takes each "?" in turn from this list, whatever name a parameter was given.
-        ''' </summary>
-        Public Shadows ReadOnly Property Parameters As SqliteParameterCollection
+        Public Shadows ReadOnly Property Parameters As OleDbParameterCollection
             Get
-                Return Sqlite.Parameters
+                Return New OleDbParameterCollection(Sqlite.Parameters)
             End Get
         End Property
 
@@ -213,6 +210,24 @@ Namespace System.Data.OleDb
         End Function
     End Class
 
+    ''' <summary>
+    ''' OLE DB binds parameters by position and ignores their names. The pages name several of them
+    ''' "?", which SQLite's own collection would take for one and the same parameter.
+    ''' </summary>
+    Public Class OleDbParameterCollection
+        Private ReadOnly Sqlite As SqliteParameterCollection
+
+        Friend Sub New(ByVal parameters As SqliteParameterCollection)
+            Sqlite = parameters
+        End Sub
+
+        Public Function AddWithValue(ByVal parameterName As String, ByVal value As Object) As SqliteParameter
+            Dim Parameter As New SqliteParameter() With {.Value = value}
+            Sqlite.Add(Parameter)
+            Return Parameter
+        End Function
+    End Class
+
     Public Class OleDbDataAdapter
         Inherits DbDataAdapter
 
@@ -257,7 +272,8 @@ Namespace System.Data.OleDb
 
     ''' <summary>
     ''' Mono looks provider names up in a built-in table that web.config cannot extend for
-    ''' System.Data.OleDb; this control answers that name itself.
+    ''' System.Data.OleDb; this control answers that name itself (web.config maps
+    ''' asp:SqlDataSource to it).
     ''' </summary>
     Public Class OleDbSqlDataSource
         Inherits Global.System.Web.UI.WebControls.SqlDataSource
@@ -266,6 +282,15 @@ Namespace System.Data.OleDb
             If ProviderName = "System.Data.OleDb" Then Return OleDbFactory.Instance
             Return MyBase.GetDbProviderFactory()
         End Function
+
+        ''' <summary>
+        ''' Mono's view loads the select parameters of a postback into a list that only the
+        ''' SelectParameters property creates.
+        ''' </summary>
+        Protected Overrides Sub LoadViewState(ByVal savedState As Object)
+            Dim Created As Global.System.Web.UI.WebControls.ParameterCollection = SelectParameters
+            MyBase.LoadViewState(savedState)
+        End Sub
     End Class
 
 End Namespace

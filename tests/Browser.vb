@@ -74,6 +74,14 @@ Public Class Browser
         Return WebUtility.HtmlDecode(Regex.Replace(Element.Groups(2).Value, "<[^>]*>", " ")).Trim()
     End Function
 
+    ''' <summary>The data rows of a grid, each as its cells' texts joined by "|".</summary>
+    Public Function Rows(ByVal grid As String) As String()
+        Dim Table As String = Regex.Match(Html, "<table[^>]*id=""" & grid & """.*?</table>", RegexOptions.Singleline).Value
+        Return Regex.Matches(Table, "<tr>(.*?)</tr>", RegexOptions.Singleline).Where(Function(r) r.Value.Contains("<td")).Select(
+            Function(r) String.Join("|", Regex.Matches(r.Groups(1).Value, "<td[^>]*>(.*?)</td>", RegexOptions.Singleline).Select(
+                Function(c) WebUtility.HtmlDecode(Regex.Replace(c.Groups(1).Value, "<[^>]*>", "")).Trim()))).ToArray()
+    End Function
+
     ''' <summary>The points of a chart's series as "X=Y" in order.</summary>
     Public Function Points(ByVal chart As String, Optional ByVal series As String = "Series1") As String()
         Dim Table As String = Regex.Match(Html, "<table class=""series"" id=""" & chart & "_" & series & """>.*?</table>", RegexOptions.Singleline).Value
