@@ -5,6 +5,9 @@
 ' provider's registration, so that asp:SqlDataSource (mapped to it in web.config) finds the factory.
 Imports System.Data.Common
 Imports System.Text.RegularExpressions
+Imports System.Web
+Imports System.Web.UI
+Imports System.Web.UI.WebControls
 Imports Mono.Data.Sqlite
 
 Namespace System.Data.OleDb
@@ -276,19 +279,40 @@ Namespace System.Data.OleDb
     ''' asp:SqlDataSource to it).
     ''' </summary>
     Public Class OleDbSqlDataSource
-        Inherits Global.System.Web.UI.WebControls.SqlDataSource
+        Inherits SqlDataSource
 
         Protected Overrides Function GetDbProviderFactory() As DbProviderFactory
             If ProviderName = "System.Data.OleDb" Then Return OleDbFactory.Instance
             Return MyBase.GetDbProviderFactory()
         End Function
 
+        Protected Overrides Function CreateDataSourceView(ByVal viewName As String) As SqlDataSourceView
+            Return New OleDbSqlDataSourceView(Me, viewName, Context)
+        End Function
+    End Class
+
+    ''' <summary>
+    ''' Where Mono's view differs from the .NET one that the pages were written for.
+    ''' </summary>
+    Public Class OleDbSqlDataSourceView
+        Inherits SqlDataSourceView
+
+        Public Sub New(ByVal owner As SqlDataSource, ByVal name As String, ByVal context As HttpContext)
+            MyBase.New(owner, name, context)
+        End Sub
+
+        ''' <summary>A view without a select command gives no rows (Mono's throws).</summary>
+        Protected Overrides Function ExecuteSelect(ByVal arguments As DataSourceSelectArguments) As IEnumerable
+            If SelectCommand = "" Then Return Nothing
+            Return MyBase.ExecuteSelect(arguments)
+        End Function
+
         ''' <summary>
-        ''' Mono's view loads the select parameters of a postback into a list that only the
+        ''' Mono loads the select parameters of a postback into a list that only the
         ''' SelectParameters property creates.
         ''' </summary>
         Protected Overrides Sub LoadViewState(ByVal savedState As Object)
-            Dim Created As Global.System.Web.UI.WebControls.ParameterCollection = SelectParameters
+            Dim Created As ParameterCollection = SelectParameters
             MyBase.LoadViewState(savedState)
         End Sub
     End Class
