@@ -638,12 +638,13 @@ Partial Public Class Strategy1
     End Sub
 
     ''' <summary>
-    ''' This does the same as Button2_Click, but transfers to Strategy2.aspx.
+    ''' This does the same as Button2_Click, but transfers to the learning-area charts page,
+    ''' profile_InfoContent.aspx.
     ''' </summary>
     Protected Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
         Session("PVName") = LblProvinceName.Text
         Session("PVProvider") = lblProvider.Text
-        Server.Transfer("Strategy2.aspx")
+        Server.Transfer("profile_InfoContent.aspx")
     End Sub
 
 End Class
