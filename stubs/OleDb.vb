@@ -2,7 +2,8 @@
 ' does not implement. It hands the work to SQLite through Mono.Data.Sqlite: the connection string's
 ' Data Source names an SQLite file and its other keys are ignored, Access's "SELECT TOP n" becomes
 ' "LIMIT n", and parameters bind by position as in OLE DB. OleDbSqlDataSource stands in for the
-' provider's registration, so that asp:SqlDataSource (mapped to it in web.config) finds the factory.
+' provider's registration, so that asp:SqlDataSource (mapped to it in web.config) finds the factory;
+' its view does what the .NET view does where Mono's differs.
 Imports System.Data.Common
 Imports System.Text.RegularExpressions
 Imports System.Web
