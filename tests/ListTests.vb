@@ -78,9 +78,10 @@ Public Class ListTests
                       "3|10015|ด.ญ.Chanida|Chantarat|1650000118785|เฉลิมขวัญสตรี|พิษณุโลก|3/1|3.05"}, Visitor.Rows("TeacView"))
     End Sub
 
+    ''' <summary>The other province's pupil (GPA 2.56) stays out of the province's list.</summary>
     <Fact>
     Public Sub GradeListOfTheProvinceKeepsItsSchoolsOnly()
-        Assert.Equal(7, Codes(List("ListGPA.aspx", "6501XXXXXX,310,3.00,3.00-3.49,7")).Length)
+        Assert.DoesNotContain("10028", Codes(List("unmasked/ListGPA.aspx", "6501XXXXXX,310,2.50,2.50-2.99,12")))
         Assert.Equal(12, Codes(List("ListGPA.aspx", "6501XXXXXX,310,2.50,2.50-2.99,12")).Length)
     End Sub
 End Class
