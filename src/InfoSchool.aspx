@@ -94,7 +94,7 @@
         <asp:SqlDataSource ID="SqlDataSource3" runat="server" />
         <asp:SqlDataSource ID="SqlDataSource4" runat="server" />
         <asp:Label ID="VSchoolCode" runat="server" Visible="False" />
-        <asp:Label ID="lblProvider" runat="server" Visible="False" />
+        <asp:Label ID="lblProvider" runat="server" Visible="False" EnableViewState="False" />
     </form>
 </body>
 </html>

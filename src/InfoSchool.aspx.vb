@@ -231,6 +231,8 @@ Partial Public Class InfoSchool
             masterConnection = Nothing
             '--------------------------------------------------------------
 
+        Else
+            lblProvider.Text = Session("PVProvider")
         End If
 
 
@@ -373,7 +375,7 @@ Partial Public Class InfoSchool
 
             schooltel.Text = Server.HtmlEncode(MRow("sch_tel").ToString)
             schoolfax.Text = Server.HtmlEncode(MRow("sch_fax").ToString)
-            SchoolArea.Text = Int2Str(MRow("Square_1")) & "&nbsp;ไร่&nbsp;&nbsp;" & Int2Str(MRow("Square_2")) & "&nbsp;งาน&nbsp;&nbsp;" & Int2Str(MRow("Square_3")) & "&nbsp;ตารางวา&nbsp;&nbsp;"
+            SchoolArea.Text = Int2Str(Val(MRow("Square_1").ToString)) & "&nbsp;ไร่&nbsp;&nbsp;" & Int2Str(Val(MRow("Square_2").ToString)) & "&nbsp;งาน&nbsp;&nbsp;" & Int2Str(Val(MRow("Square_3").ToString)) & "&nbsp;ตารางวา&nbsp;&nbsp;"
             SchoolDate.Text = Server.HtmlEncode(MRow("establish_date").ToString)
 
             VSchoolName.Text = "โรงเรียน" & Server.HtmlEncode(MRow("sch_name").ToString) & "  " _
@@ -457,6 +459,7 @@ Partial Public Class InfoSchool
            Not (vUri.Scheme = Uri.UriSchemeHttp OrElse vUri.Scheme = Uri.UriSchemeHttps) Then
             Return ""
         End If
+        If vUri Is Nothing AndAlso vUrl <> "" Then Return "http://" & vUrl
         Return vUrl
     End Function
 

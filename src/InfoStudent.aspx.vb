@@ -73,6 +73,8 @@ Partial Class InfoStudent
             ''--------- For Generate School in Province in Tree: End of Segment
             lblProvider.Text = xProvider
             ShowInfoStudent()
+        Else
+            lblProvider.Text = CType(Session("PVProvider"), String)
         End If
     End Sub
 

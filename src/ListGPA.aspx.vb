@@ -47,7 +47,7 @@ Partial Class ListGPA
         OleDs = Nothing
         OleCon.Close()
         OleCon = Nothing
-        HeaderTxt.Text = HeaderString & " [" & kData(4).ToString & "]"
+        HeaderTxt.Text = Server.HtmlEncode(HeaderString & " [" & kData(4).ToString & "]")
         '//step2
         Dim cDataCode As String = ""
         Dim cData1Fld As String = ""
@@ -155,10 +155,10 @@ Partial Class ListGPA
                     oRow.Item("cData3") = MyDecrypt(kRec.Item("LASTNAME").ToString)
                     oRow.Item("cData4") = kRec.Item("PIN").ToString
                 Else
-                    oRow.Item("cData1") = kRec.Item("ID").ToString.Substring(0, 3) & "XX"
+                    oRow.Item("cData1") = Left(kRec.Item("ID").ToString, 3) & "XX"
                     oRow.Item("cData2") = kRec.Item("PREFIX").ToString & Me.Duplicate("X", kRec.Item("FIRSTNAME").ToString.Length)
                     oRow.Item("cData3") = Me.Duplicate("X", kRec.Item("LASTNAME").ToString.Length)
-                    oRow.Item("cData4") = kRec.Item("PIN").ToString.Substring(0, 6) & "XXXX"
+                    oRow.Item("cData4") = Left(kRec.Item("PIN").ToString, 6) & "XXXX"
                 End If
                 oRow.Item("cData5") = kRec.Item("sch_name").ToString
                 oRow.Item("cData6") = kRec.Item("sch_PROVINCE").ToString

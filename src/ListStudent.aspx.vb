@@ -56,7 +56,7 @@ Partial Public Class Liststudent
         xCNStr2.Close()
         xCNStr2 = Nothing
 
-        HeaderTxt.Text = TextStr & " [" & ArrayPiece(4).ToString & "]"
+        HeaderTxt.Text = Server.HtmlEncode(TextStr & " [" & ArrayPiece(4).ToString & "]")
 
         Dim SqlTxt2 As String = ""
         Dim SqlTxt3 As String = "Select count(*) as RecCount From A_Students "
@@ -102,7 +102,7 @@ Partial Public Class Liststudent
 
 
         If (SqlTxt2 = "A_STUDENTS.ROOM") Or (SqlTxt2 = "A_STUDENTS.F_OCCUPATION") Or (SqlTxt2 = "A_STUDENTS.M_OCCUPATION") Then
-            If (ArrayPiece(2).ToString = "X") OrElse (ArrayPiece(2).ToString.Substring(1, 1) = "X") Then
+            If (ArrayPiece(2).ToString = "X") OrElse (ArrayPiece(2).ToString.Length > 1 AndAlso ArrayPiece(2).ToString.Substring(1, 1) = "X") Then
                 Sqlstr = "SELECT A_STUDENTS.ID, A_STUDENTS.PREFIX, A_STUDENTS.FIRSTNAME, A_STUDENTS.LASTNAME,A_STUDENTS.PIN, A_STUDENTS.sch_id, A_STUDENTS.xMo,A_STUDENTS.Room,A_SchoolInformation.sch_name, A_SchoolInformation.sch_PROVINCE," & SqlTxt2 & " as DataCode" &
             " FROM A_STUDENTS INNER JOIN A_SchoolInformation ON A_STUDENTS.sch_id = A_SchoolInformation.sch_id" &
             " WHERE(" & xClause & " And ( ((" & SqlTxt2 & ") = 0) Or ((" & SqlTxt2 & ") is Null )) ) ORDER BY A_STUDENTS.sch_id,A_STUDENTS.ID "
@@ -192,7 +192,7 @@ Partial Public Class Liststudent
                 dr("cData1") = iRow("ID").ToString
                 dr("cData2") = iRow("PREFIX").ToString & MyDecrypt(iRow("FIRSTNAME").ToString)
                 dr("cData3") = MyDecrypt(iRow("LASTNAME").ToString)
-                dr("cData4") = iRow("PIN").ToString.Substring(0, 6) & "XXXX"
+                dr("cData4") = Left(iRow("PIN").ToString, 6) & "XXXX"
                 dr("cData5") = iRow("sch_name").ToString
                 dr("cData6") = iRow("sch_PROVINCE").ToString
                 dr("cData7") = iRow("xMo").ToString & "/" & iRow("Room").ToString

@@ -36,7 +36,7 @@
         <asp:SqlDataSource ID="SqlDataSource1" runat="server" />
         <asp:Label ID="VSchoolCode" runat="server" Visible="False" />
         <asp:Label ID="vInfoCode" runat="server" Visible="False" />
-        <asp:Label ID="lblProvider" runat="server" Visible="False" />
+        <asp:Label ID="lblProvider" runat="server" Visible="False" EnableViewState="False" />
     </form>
 </body>
 </html>

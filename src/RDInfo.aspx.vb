@@ -9,8 +9,8 @@ Partial Class InfoGPA
 
     ''' <summary>
     ''' Runs on every request, but all setup is inside the first-load branch below. Postbacks rely
-    ''' on VSchoolCode, vInfoCode and lblProvider keeping their values in view state, because
-    ''' ShowInfoStudent reads those labels.
+    ''' on VSchoolCode and vInfoCode keeping their values in view state, and fill lblProvider
+    ''' again from the session, because ShowInfoStudent reads those labels.
     ''' </summary>
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
@@ -97,11 +97,13 @@ Partial Class InfoGPA
             myConnection = Nothing
 
 
-            ' Keeps the connection string on the page so postback handlers, which skip the Session
-            ' read, can still query.
+            ' Keeps the connection string on the page for ShowInfoStudent. The label keeps no view
+            ' state, so postbacks fill it again below.
             lblProvider.Text = vProvider
             Call ShowInfoStudent()
 
+        Else
+            lblProvider.Text = Session("PVProvider")
         End If
 
 

@@ -132,7 +132,7 @@
             <asp:Label ID="Label3" runat="server" Text="กราฟผลการเรียนเฉลี่ยกลุ่มสาระ" /> <asp:Button ID="Button1" runat="server" Text="แสดงกราฟ" />
             <asp:Label ID="Label10" runat="server" Text="เปรียบเทียบสองโรงเรียน" /> <asp:Button ID="Button2" runat="server" Text="เปรียบเทียบ" />
         </p>
-        <asp:Label ID="lblProvider" runat="server" Visible="False" />
+        <asp:Label ID="lblProvider" runat="server" Visible="False" EnableViewState="False" />
         <asp:Label ID="LblProvinceName" runat="server" Visible="False" />
         <asp:Label ID="VSchoolCode" runat="server" Visible="False" />
         <asp:Label ID="vInfoCode" runat="server" Visible="False" />

@@ -9,9 +9,9 @@ Partial Public Class Strategy1
     End Sub
 
     ''' <summary>
-    ''' This runs only on the first request. Postbacks rely on view state to keep lblProvider,
-    ''' vSch_ID, vMo and the list items, and ShowSchoolCockpit reads the connection string from
-    ''' lblProvider.Text rather than from Session.
+    ''' This runs only on the first request. Postbacks rely on view state to keep vSch_ID, vMo and
+    ''' the list items, and fill lblProvider again from Session, since ShowSchoolCockpit reads the
+    ''' connection string from lblProvider.Text.
     ''' </summary>
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         If Not Page.IsPostBack Then
@@ -95,6 +95,8 @@ Partial Public Class Strategy1
             myConnection1 = Nothing
 
             ShowSchoolCockpit(vSch_ID.Text, vMo.Text)
+        Else
+            lblProvider.Text = Session("PVProvider")
         End If
     End Sub
 
@@ -628,7 +630,7 @@ Partial Public Class Strategy1
     End Sub
 
     ''' <summary>
-    ''' Session is refilled from the labels kept in view state before the transfer. Server.Transfer
+    ''' Session is refilled from the page's labels before the transfer. Server.Transfer
     ''' runs Strategy3.aspx in this same request, and the browser address stays on this page.
     ''' </summary>
     Protected Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click

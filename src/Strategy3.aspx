@@ -133,7 +133,7 @@
             <asp:Label ID="Label10" runat="server" Text="สีชมพู: โรงเรียนที่ 1 ไม่ต่ำกว่าโรงเรียนที่ 2" />
             <asp:Label ID="Label11" runat="server" Text="สีฟ้า: โรงเรียนที่ 1 ต่ำกว่าโรงเรียนที่ 2" />
         </p>
-        <asp:Label ID="lblProvider" runat="server" Visible="False" />
+        <asp:Label ID="lblProvider" runat="server" Visible="False" EnableViewState="False" />
         <asp:Label ID="LblProvinceName" runat="server" Visible="False" />
         <asp:Label ID="VSchoolCode" runat="server" Visible="False" />
         <asp:Label ID="vInfoCode" runat="server" Visible="False" />

@@ -24,13 +24,13 @@ Partial Public Class Strategy3
         Dim configqrt As String = ""
         Dim configsstr As String = ""
 
-        ' Runs only on the first request. Postbacks rebuild nothing here and rely on view state to
-        ' keep the label texts and dropdown items set below.
+        ' Runs only on the first request. Postbacks rebuild nothing here but lblProvider, and rely
+        ' on view state to keep the other label texts and dropdown items set below.
         If Not Page.IsPostBack Then
 
-            ' lblProvider keeps this connection string across postbacks. ShowSchoolCockpit2 reads
-            ' it from the label, not from the session, so the label must be filled before any
-            ' draw.
+            ' ShowSchoolCockpit2 reads this connection string from lblProvider, not from the
+            ' session, so the label must be filled before any draw. It keeps no view state, so
+            ' postbacks fill it again below.
             ConnS = CStr(Session("PVProvider"))
             configsstr = CStr(Application("PVCode4"))
             configqrt = CStr(Application("PVCode"))
@@ -129,6 +129,8 @@ Partial Public Class Strategy3
 
             ShowSchoolCockpit2(vSch_ID.Text, vSch_ID2.Text, vMo.Text)
 
+        Else
+            Me.lblProvider.Text = CStr(Session("PVProvider"))
         End If
     End Sub
 

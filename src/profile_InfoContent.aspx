@@ -85,7 +85,7 @@
             </tr>
         </table>
         <asp:Label ID="vSch_ID" runat="server" Visible="False" />
-        <asp:Label ID="lblProvider" runat="server" Visible="False" />
+        <asp:Label ID="lblProvider" runat="server" Visible="False" EnableViewState="False" />
         <asp:Label ID="VSchoolCode" runat="server" Visible="False" />
         <asp:Label ID="vInfoCode" runat="server" Visible="False" />
     </form>

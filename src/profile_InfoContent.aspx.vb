@@ -36,8 +36,8 @@ Partial Class InfoContent
             Me.VSchoolCode.Text = Pcode4
             Me.VSchoolName.Text = "สารสนเทศผลการเรียนเฉลี่ยกลุ่มสาระการเรียนรู้" & "นักเรียนจังหวัด" & Pname
             ' ShowSchoolContents reads the connection string back from this label. Postbacks skip
-            ' this whole block, so the label must keep its text across postbacks or every later
-            ' query has no connection string.
+            ' this whole block, so they fill the label again below from the session (it keeps no
+            ' view state) or every later query has no connection string.
             Me.lblProvider.Text = strDB
             Me.vSch_ID.Text = Pcode4 & "XXXXXX"
             Dim MyConnectionx As OleDbConnection
@@ -92,6 +92,8 @@ Partial Class InfoContent
             ' same row. The two series on each chart stay identical until a school is picked.
             ShowSchoolContents(Me.vSch_ID.Text)
 
+        Else
+            Me.lblProvider.Text = CType(Session("PVProvider"), String)
         End If
 
     End Sub

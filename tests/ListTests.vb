@@ -48,11 +48,18 @@ Public Class ListTests
     <InlineData("6501010001,202,2T,รวม,1", "10004")>
     <InlineData("6501XXXXXX,221,01,เกษตรกรรม,8", "10004 10006 10010 10014 10016 10020 10024 10026")>
     <InlineData("6501010001,221,XX,ไม่ระบุ,2", "10005 10009")>
-    <InlineData("6501010001,222,TT,รวม,10", "10001 10003 10004 10005 10006 10007 10008 10009 10010 10011")>
+    <InlineData("6501010001,222,T,รวม,10", "10001 10003 10004 10005 10006 10007 10008 10009 10010 10011")>
     Public Sub StudentListBranchesReturnTheRightPeople(ByVal data As String, ByVal expected As String)
         Dim Visitor = List("ListStudent.aspx", data)
         Assert.Equal(expected.Split(" "c), Codes(Visitor))
         Assert.Equal("จำนวน " & expected.Split(" "c).Length & " ระเบียน", Visitor.Text("MessageLabel"))
+    End Sub
+
+    <Theory>
+    <InlineData("ListStudent.aspx", "6501010001,201,1,ม.1 &amp; ม.2,2", "รายชื่อนักเรียนโรงเรียนพิษณุโลกพิทยาคม  จำแนกตามชั้น ม.1 &amp; ม.2 [2]")>
+    <InlineData("ListGPA.aspx", "6501010002,310,3.00,3.00-3.49,&lt;3", "รายชื่อนักเรียนโรงเรียนเฉลิมขวัญสตรี  เกรดเฉลี่ยสะสม 3.00-3.49 [&lt;3]")>
+    Public Sub ListHeadersShowTheLinkTextAsItIs(ByVal page As String, ByVal data As String, ByVal header As String)
+        Assert.Equal(header, List(page, Uri.EscapeDataString(data)).Text("HeaderTxt"))
     End Sub
 
     <Fact>

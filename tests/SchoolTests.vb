@@ -39,7 +39,7 @@ Public Class SchoolTests
         Visitor.Follow("เฉลิมขวัญสตรี")
         Assert.Contains(">-&nbsp;ไร่&nbsp;&nbsp;-&nbsp;งาน&nbsp;&nbsp;-&nbsp;ตารางวา&nbsp;&nbsp;<", Visitor.Html)
         Assert.Contains(">บ.6&nbsp;&nbsp;&nbsp;ถ.พุทธบูชา&nbsp;&nbsp;&nbsp;ต.ในเมือง", Visitor.Html)
-        Assert.Contains("href=""www.chalermkwan.example""", Visitor.Html)
+        Assert.Contains("href=""http://www.chalermkwan.example""", Visitor.Html)
         Visitor.Follow("วังทองพิทยาคม")
         Assert.Matches("<a id=""SchoolWeb"">ftp://wangthong.example/</a>", Visitor.Html)
     End Sub

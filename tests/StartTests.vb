@@ -1,3 +1,6 @@
+Imports System.Text
+Imports System.Text.RegularExpressions
+
 ''' <summary>The start (Global.asax), the configuration page and the overview charts.</summary>
 Public Class StartTests
 
@@ -6,6 +9,22 @@ Public Class StartTests
         Dim Visitor As New Browser()
         Visitor.Open("RDGraphSH2.aspx")
         Assert.Matches("^Provider=Microsoft\.ACE\.OLEDB\.12\.0;Data Source=/.+/databases/school\.accdb;", Visitor.Text("Label1"))
+    End Sub
+
+    ''' <summary>The pages that query through lblProvider send the connection string neither in the page nor in its view state.</summary>
+    <Theory>
+    <InlineData("InfoStudent.aspx")>
+    <InlineData("RDInfo.aspx")>
+    <InlineData("InfoSchool.aspx")>
+    <InlineData("Strategy1.aspx")>
+    <InlineData("Strategy3.aspx")>
+    <InlineData("profile_InfoContent.aspx")>
+    Public Sub PagesKeepTheConnectionStringOnTheServer(ByVal page As String)
+        Dim Visitor As New Browser()
+        Visitor.Open(page)
+        Dim State As String = Regex.Match(Visitor.Html, "id=""__VIEWSTATE"" value=""([^""]*)""").Groups(1).Value
+        Assert.NotEmpty(State)
+        Assert.DoesNotContain("school.accdb", Visitor.Html & Encoding.UTF8.GetString(Convert.FromBase64String(State)))
     End Sub
 
     <Fact>
