@@ -9,7 +9,7 @@ Partial Public Class Strategy1
     End Sub
 
     ''' <summary>
-    ''' This runs only on the first request. Postbacks rely on view state to keep vSch_ID, vMo and
+    ''' The setup runs only on the first request. Postbacks rely on view state to keep vSch_ID, vMo and
     ''' the list items, and fill lblProvider again from Session, since ShowSchoolCockpit reads the
     ''' connection string from lblProvider.Text.
     ''' </summary>
