@@ -249,7 +249,7 @@ Partial Class InfoStudent
             Chart1.Height = CType(500, Unit)
         End If
 
-        Chart1.ImageType = CType(5, Dundas.Charting.WebControl.ChartImageType)
+        Chart1.ImageType = Dundas.Charting.WebControl.ChartImageType.Png
         Chart1.AnimationTheme = CType(1, Dundas.Charting.WebControl.AnimationTheme)
     End Sub
 

@@ -25,7 +25,7 @@ Partial Class GraphInfo0
         Chart1.Series.Item("Series1").ValueMemberX = "sCandidate"
         Chart1.Series.Item("Series1").ValueMembersY = "NumbS"
 
-        Chart1.ImageType = CType(5, Dundas.Charting.WebControl.ChartImageType)
+        Chart1.ImageType = Dundas.Charting.WebControl.ChartImageType.Png
         Chart1.AnimationTheme = CType(3, Dundas.Charting.WebControl.AnimationTheme)
         Chart1.DataBind()
 
@@ -39,7 +39,7 @@ Partial Class GraphInfo0
         Chart2.Series.Item("Series1").ValueMemberX = "sCandidate"
         Chart2.Series.Item("Series1").ValueMembersY = "NumbS"
 
-        Chart2.ImageType = CType(5, Dundas.Charting.WebControl.ChartImageType)
+        Chart2.ImageType = Dundas.Charting.WebControl.ChartImageType.Png
         Chart2.AnimationTheme = CType(3, Dundas.Charting.WebControl.AnimationTheme)
         Chart2.DataBind()
 

@@ -201,7 +201,7 @@ Partial Class InfoGPA
 
         Chart1.Height = 450
 
-        Chart1.ImageType = CType(5, Dundas.Charting.WebControl.ChartImageType)
+        Chart1.ImageType = Dundas.Charting.WebControl.ChartImageType.Png
         Chart1.AnimationTheme = CType(1, Dundas.Charting.WebControl.AnimationTheme)
 
         '**********************************************************************************

@@ -215,7 +215,7 @@ Partial Class InfoContent
         ds12.DataBindXY(strlresult1, New System.Collections.IEnumerable() {pCh1})
 
 
-        Me.Chart1.ImageType = CType(5, Dundas.Charting.WebControl.ChartImageType)
+        Me.Chart1.ImageType = Dundas.Charting.WebControl.ChartImageType.Png
         Me.Chart1.AnimationTheme = CType(1, Dundas.Charting.WebControl.AnimationTheme)
 
 
@@ -280,7 +280,7 @@ Partial Class InfoContent
         Dim ds22 As DataPointCollection = Me.Chart2.Series("Series2").Points
         ds22.DataBindXY(strlresult1, New System.Collections.IEnumerable() {pCh2})
 
-        Me.Chart2.ImageType = CType(5, Dundas.Charting.WebControl.ChartImageType)
+        Me.Chart2.ImageType = Dundas.Charting.WebControl.ChartImageType.Png
         Me.Chart2.AnimationTheme = CType(1, Dundas.Charting.WebControl.AnimationTheme)
 
 
@@ -347,7 +347,7 @@ Partial Class InfoContent
         Dim ds32 As DataPointCollection = Me.Chart3.Series("Series2").Points
         ds32.DataBindXY(strlresult1, New System.Collections.IEnumerable() {pCh3})
 
-        Me.Chart3.ImageType = CType(5, Dundas.Charting.WebControl.ChartImageType)
+        Me.Chart3.ImageType = Dundas.Charting.WebControl.ChartImageType.Png
         Me.Chart3.AnimationTheme = CType(1, Dundas.Charting.WebControl.AnimationTheme)
 
 
@@ -414,7 +414,7 @@ Partial Class InfoContent
         ds42.DataBindXY(strlresult1, New System.Collections.IEnumerable() {pCh4})
 
 
-        Me.Chart4.ImageType = CType(5, Dundas.Charting.WebControl.ChartImageType)
+        Me.Chart4.ImageType = Dundas.Charting.WebControl.ChartImageType.Png
         Me.Chart4.AnimationTheme = CType(1, Dundas.Charting.WebControl.AnimationTheme)
 
 
@@ -480,7 +480,7 @@ Partial Class InfoContent
         Dim ds52 As DataPointCollection = Me.Chart5.Series("Series2").Points
         ds52.DataBindXY(strlresult1, New System.Collections.IEnumerable() {pCh5})
 
-        Me.Chart5.ImageType = CType(5, Dundas.Charting.WebControl.ChartImageType)
+        Me.Chart5.ImageType = Dundas.Charting.WebControl.ChartImageType.Png
         Me.Chart5.AnimationTheme = CType(1, Dundas.Charting.WebControl.AnimationTheme)
 
 
@@ -549,7 +549,7 @@ Partial Class InfoContent
         ds62.DataBindXY(strlresult1, New System.Collections.IEnumerable() {pCh6})
 
 
-        Me.Chart6.ImageType = CType(5, Dundas.Charting.WebControl.ChartImageType)
+        Me.Chart6.ImageType = Dundas.Charting.WebControl.ChartImageType.Png
         Me.Chart6.AnimationTheme = CType(1, Dundas.Charting.WebControl.AnimationTheme)
 
 
@@ -616,7 +616,7 @@ Partial Class InfoContent
         Dim ds2 As DataPointCollection = Me.ChartJ.Series("Series2").Points
         ds2.DataBindXY(strlresult1, New System.Collections.IEnumerable() {pChJ})
 
-        Me.ChartJ.ImageType = CType(5, Dundas.Charting.WebControl.ChartImageType)
+        Me.ChartJ.ImageType = Dundas.Charting.WebControl.ChartImageType.Png
         Me.ChartJ.AnimationTheme = CType(1, Dundas.Charting.WebControl.AnimationTheme)
 
 
@@ -682,7 +682,7 @@ Partial Class InfoContent
         Dim dss2 As DataPointCollection = Me.ChartS.Series("Series2").Points
         dss2.DataBindXY(strlresult1, New System.Collections.IEnumerable() {pChS})
 
-        Me.ChartS.ImageType = CType(5, Dundas.Charting.WebControl.ChartImageType)
+        Me.ChartS.ImageType = Dundas.Charting.WebControl.ChartImageType.Png
         Me.ChartS.AnimationTheme = CType(1, Dundas.Charting.WebControl.AnimationTheme)
 
         dsDataSet = Nothing
