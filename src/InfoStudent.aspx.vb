@@ -244,9 +244,9 @@ Partial Class InfoStudent
         ' Each bar row gets 40 pixels, with a 500-pixel minimum. For example, 12 rows would need
         ' 480 pixels and so get 500; 13 rows get 520; 50 rows get 2000.
         If xRowCount > 12 Then
-            Chart1.Height = CType((xRowCount * 40), Unit)
+            Chart1.Height = xRowCount * 40
         Else
-            Chart1.Height = CType(500, Unit)
+            Chart1.Height = 500
         End If
 
         Chart1.ImageType = Dundas.Charting.WebControl.ChartImageType.Png

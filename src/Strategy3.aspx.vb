@@ -308,21 +308,21 @@ Partial Public Class Strategy3
         With Gauge1.CircularGauges("Default")
             ' The scale runs from 0 to 4 with a tick every 0.5. Range2 also ends at 4, so changing
             ' Maximum means changing Range2's EndValue too.
-            CType(.Scales("Default"), ScaleBase).Minimum = 0
-            CType(.Scales("Default"), ScaleBase).Maximum = 4
-            CType(.Scales("Default"), ScaleBase).Interval = 0.5
+            .Scales("Default").Minimum = 0
+            .Scales("Default").Maximum = 4
+            .Scales("Default").Interval = 0.5
 
             ' The two ranges split the dial at the benchmark, e.g. DC = 2.5 gives OrangeRed from 0
             ' to 2.5 and Lime from 2.5 to 4.
-            CType(.Ranges("Range1"), RangeBase).FillGradientType = RangeGradientType.LeftRight
-            CType(.Ranges("Range1"), RangeBase).FillColor = Color.OrangeRed
-            CType(.Ranges("Range1"), RangeBase).FillGradientEndColor = Color.OrangeRed
+            .Ranges("Range1").FillGradientType = RangeGradientType.LeftRight
+            .Ranges("Range1").FillColor = Color.OrangeRed
+            .Ranges("Range1").FillGradientEndColor = Color.OrangeRed
             .Ranges("Range1").StartValue = 0
             .Ranges("Range1").EndValue = DC(i)
 
-            CType(.Ranges("Range2"), RangeBase).FillGradientType = RangeGradientType.LeftRight
-            CType(.Ranges("Range2"), RangeBase).FillColor = Color.Lime
-            CType(.Ranges("Range2"), RangeBase).FillGradientEndColor = Color.Lime
+            .Ranges("Range2").FillGradientType = RangeGradientType.LeftRight
+            .Ranges("Range2").FillColor = Color.Lime
+            .Ranges("Range2").FillGradientEndColor = Color.Lime
             .Ranges("Range2").StartValue = DC(i)
             .Ranges("Range2").EndValue = 4
 
@@ -330,20 +330,20 @@ Partial Public Class Strategy3
             ' (DCS).
             .Pointers("Obec").NeedleStyle = NeedleStyle.Style2
             .Pointers("Obec").Width = 9
-            CType(.Pointers("Obec"), PointerBase).Value = DC(i)
+            .Pointers("Obec").Value = DC(i)
 
             .Pointers("Region").NeedleStyle = NeedleStyle.Style2
             .Pointers("Region").Width = 9
-            CType(.Pointers("Region"), PointerBase).Value = DC2(i)
+            .Pointers("Region").Value = DC2(i)
 
 
             .Pointers("School").NeedleStyle = NeedleStyle.Style2
             .Pointers("School").Width = 9
-            CType(.Pointers("School"), PointerBase).Value = DCS(i)
+            .Pointers("School").Value = DCS(i)
 
-            CType(.Pointers("Obec"), PointerBase).Visible = True
-            CType(.Pointers("Region"), PointerBase).Visible = True
-            CType(.Pointers("School"), PointerBase).Visible = True
+            .Pointers("Obec").Visible = True
+            .Pointers("Region").Visible = True
+            .Pointers("School").Visible = True
 
         End With
 
@@ -355,37 +355,37 @@ Partial Public Class Strategy3
         MStr2.Text = "เฉลี่ยโรงเรียน1=" + String.Format("{0:0.00}", DCS(i)) + " โรงเรียน2=" + String.Format("{0:0.00}", DC2(i))
         Gauge2.BackColor = IIf(DCS(i) >= DC2(i), Color.Pink, Color.Turquoise)
         With Gauge2.CircularGauges("Default")
-            CType(.Scales("Default"), ScaleBase).Minimum = 0
-            CType(.Scales("Default"), ScaleBase).Maximum = 4
-            CType(.Scales("Default"), ScaleBase).Interval = 0.5
+            .Scales("Default").Minimum = 0
+            .Scales("Default").Maximum = 4
+            .Scales("Default").Interval = 0.5
 
-            CType(.Ranges("Range1"), RangeBase).FillGradientType = RangeGradientType.LeftRight
-            CType(.Ranges("Range1"), RangeBase).FillColor = Color.OrangeRed
-            CType(.Ranges("Range1"), RangeBase).FillGradientEndColor = Color.OrangeRed
+            .Ranges("Range1").FillGradientType = RangeGradientType.LeftRight
+            .Ranges("Range1").FillColor = Color.OrangeRed
+            .Ranges("Range1").FillGradientEndColor = Color.OrangeRed
             .Ranges("Range1").StartValue = 0
             .Ranges("Range1").EndValue = DC(i)
 
-            CType(.Ranges("Range2"), RangeBase).FillGradientType = RangeGradientType.LeftRight
-            CType(.Ranges("Range2"), RangeBase).FillColor = Color.Lime
-            CType(.Ranges("Range2"), RangeBase).FillGradientEndColor = Color.Lime
+            .Ranges("Range2").FillGradientType = RangeGradientType.LeftRight
+            .Ranges("Range2").FillColor = Color.Lime
+            .Ranges("Range2").FillGradientEndColor = Color.Lime
             .Ranges("Range2").StartValue = DC(i)
             .Ranges("Range2").EndValue = 4
 
             .Pointers("Obec").NeedleStyle = NeedleStyle.Style2
             .Pointers("Obec").Width = 9
-            CType(.Pointers("Obec"), PointerBase).Value = DC(i)
+            .Pointers("Obec").Value = DC(i)
 
             .Pointers("Region").NeedleStyle = NeedleStyle.Style2
             .Pointers("Region").Width = 9
-            CType(.Pointers("Region"), PointerBase).Value = DC2(i)
+            .Pointers("Region").Value = DC2(i)
 
             .Pointers("School").NeedleStyle = NeedleStyle.Style2
             .Pointers("School").Width = 9
-            CType(.Pointers("School"), PointerBase).Value = DCS(i)
+            .Pointers("School").Value = DCS(i)
 
-            CType(.Pointers("Obec"), PointerBase).Visible = True
-            CType(.Pointers("Region"), PointerBase).Visible = True
-            CType(.Pointers("School"), PointerBase).Visible = True
+            .Pointers("Obec").Visible = True
+            .Pointers("Region").Visible = True
+            .Pointers("School").Visible = True
 
 
         End With
@@ -395,37 +395,37 @@ Partial Public Class Strategy3
         MStr3.Text = "เฉลี่ยโรงเรียน1=" + String.Format("{0:0.00}", DCS(i)) + " โรงเรียน2=" + String.Format("{0:0.00}", DC2(i))
         Gauge3.BackColor = IIf(DCS(i) >= DC2(i), Color.Pink, Color.Turquoise)
         With Gauge3.CircularGauges("Default")
-            CType(.Scales("Default"), ScaleBase).Minimum = 0
-            CType(.Scales("Default"), ScaleBase).Maximum = 4
-            CType(.Scales("Default"), ScaleBase).Interval = 0.5
+            .Scales("Default").Minimum = 0
+            .Scales("Default").Maximum = 4
+            .Scales("Default").Interval = 0.5
 
-            CType(.Ranges("Range1"), RangeBase).FillGradientType = RangeGradientType.LeftRight
-            CType(.Ranges("Range1"), RangeBase).FillColor = Color.OrangeRed
-            CType(.Ranges("Range1"), RangeBase).FillGradientEndColor = Color.OrangeRed
+            .Ranges("Range1").FillGradientType = RangeGradientType.LeftRight
+            .Ranges("Range1").FillColor = Color.OrangeRed
+            .Ranges("Range1").FillGradientEndColor = Color.OrangeRed
             .Ranges("Range1").StartValue = 0
             .Ranges("Range1").EndValue = DC(i)
 
-            CType(.Ranges("Range2"), RangeBase).FillGradientType = RangeGradientType.LeftRight
-            CType(.Ranges("Range2"), RangeBase).FillColor = Color.Lime
-            CType(.Ranges("Range2"), RangeBase).FillGradientEndColor = Color.Lime
+            .Ranges("Range2").FillGradientType = RangeGradientType.LeftRight
+            .Ranges("Range2").FillColor = Color.Lime
+            .Ranges("Range2").FillGradientEndColor = Color.Lime
             .Ranges("Range2").StartValue = DC(i)
             .Ranges("Range2").EndValue = 4
 
             .Pointers("Obec").NeedleStyle = NeedleStyle.Style2
             .Pointers("Obec").Width = 9
-            CType(.Pointers("Obec"), PointerBase).Value = DC(i)
+            .Pointers("Obec").Value = DC(i)
 
             .Pointers("Region").NeedleStyle = NeedleStyle.Style2
             .Pointers("Region").Width = 9
-            CType(.Pointers("Region"), PointerBase).Value = DC2(i)
+            .Pointers("Region").Value = DC2(i)
 
             .Pointers("School").NeedleStyle = NeedleStyle.Style2
             .Pointers("School").Width = 9
-            CType(.Pointers("School"), PointerBase).Value = DCS(i)
+            .Pointers("School").Value = DCS(i)
 
-            CType(.Pointers("Obec"), PointerBase).Visible = True
-            CType(.Pointers("Region"), PointerBase).Visible = True
-            CType(.Pointers("School"), PointerBase).Visible = True
+            .Pointers("Obec").Visible = True
+            .Pointers("Region").Visible = True
+            .Pointers("School").Visible = True
 
         End With
 
@@ -434,37 +434,37 @@ Partial Public Class Strategy3
         MStr4.Text = "เฉลี่ยโรงเรียน1=" + String.Format("{0:0.00}", DCS(i)) + " โรงเรียน2=" + String.Format("{0:0.00}", DC2(i))
         Gauge4.BackColor = IIf(DCS(i) >= DC2(i), Color.Pink, Color.Turquoise)
         With Gauge4.CircularGauges("Default")
-            CType(.Scales("Default"), ScaleBase).Minimum = 0
-            CType(.Scales("Default"), ScaleBase).Maximum = 4
-            CType(.Scales("Default"), ScaleBase).Interval = 0.5
+            .Scales("Default").Minimum = 0
+            .Scales("Default").Maximum = 4
+            .Scales("Default").Interval = 0.5
 
-            CType(.Ranges("Range1"), RangeBase).FillGradientType = RangeGradientType.LeftRight
-            CType(.Ranges("Range1"), RangeBase).FillColor = Color.OrangeRed
-            CType(.Ranges("Range1"), RangeBase).FillGradientEndColor = Color.OrangeRed
+            .Ranges("Range1").FillGradientType = RangeGradientType.LeftRight
+            .Ranges("Range1").FillColor = Color.OrangeRed
+            .Ranges("Range1").FillGradientEndColor = Color.OrangeRed
             .Ranges("Range1").StartValue = 0
             .Ranges("Range1").EndValue = DC(i)
 
-            CType(.Ranges("Range2"), RangeBase).FillGradientType = RangeGradientType.LeftRight
-            CType(.Ranges("Range2"), RangeBase).FillColor = Color.Lime
-            CType(.Ranges("Range2"), RangeBase).FillGradientEndColor = Color.Lime
+            .Ranges("Range2").FillGradientType = RangeGradientType.LeftRight
+            .Ranges("Range2").FillColor = Color.Lime
+            .Ranges("Range2").FillGradientEndColor = Color.Lime
             .Ranges("Range2").StartValue = DC(i)
             .Ranges("Range2").EndValue = 4
 
             .Pointers("Obec").NeedleStyle = NeedleStyle.Style2
             .Pointers("Obec").Width = 9
-            CType(.Pointers("Obec"), PointerBase).Value = DC(i)
+            .Pointers("Obec").Value = DC(i)
 
             .Pointers("Region").NeedleStyle = NeedleStyle.Style2
             .Pointers("Region").Width = 9
-            CType(.Pointers("Region"), PointerBase).Value = DC2(i)
+            .Pointers("Region").Value = DC2(i)
 
             .Pointers("School").NeedleStyle = NeedleStyle.Style2
             .Pointers("School").Width = 9
-            CType(.Pointers("School"), PointerBase).Value = DCS(i)
+            .Pointers("School").Value = DCS(i)
 
-            CType(.Pointers("Obec"), PointerBase).Visible = True
-            CType(.Pointers("Region"), PointerBase).Visible = True
-            CType(.Pointers("School"), PointerBase).Visible = True
+            .Pointers("Obec").Visible = True
+            .Pointers("Region").Visible = True
+            .Pointers("School").Visible = True
 
         End With
 
@@ -475,37 +475,37 @@ Partial Public Class Strategy3
         MStr5.Text = "เฉลี่ยโรงเรียน1=" + String.Format("{0:0.00}", DCS(i)) + " โรงเรียน2=" + String.Format("{0:0.00}", DC2(i))
         Gauge5.BackColor = IIf(DCS(i) >= DC2(i), Color.Pink, Color.Turquoise)
         With Gauge5.CircularGauges("Default")
-            CType(.Scales("Default"), ScaleBase).Minimum = 0
-            CType(.Scales("Default"), ScaleBase).Maximum = 4
-            CType(.Scales("Default"), ScaleBase).Interval = 0.5
+            .Scales("Default").Minimum = 0
+            .Scales("Default").Maximum = 4
+            .Scales("Default").Interval = 0.5
 
-            CType(.Ranges("Range1"), RangeBase).FillGradientType = RangeGradientType.LeftRight
-            CType(.Ranges("Range1"), RangeBase).FillColor = Color.OrangeRed
-            CType(.Ranges("Range1"), RangeBase).FillGradientEndColor = Color.OrangeRed
+            .Ranges("Range1").FillGradientType = RangeGradientType.LeftRight
+            .Ranges("Range1").FillColor = Color.OrangeRed
+            .Ranges("Range1").FillGradientEndColor = Color.OrangeRed
             .Ranges("Range1").StartValue = 0
             .Ranges("Range1").EndValue = DC(i)
 
-            CType(.Ranges("Range2"), RangeBase).FillGradientType = RangeGradientType.LeftRight
-            CType(.Ranges("Range2"), RangeBase).FillColor = Color.Lime
-            CType(.Ranges("Range2"), RangeBase).FillGradientEndColor = Color.Lime
+            .Ranges("Range2").FillGradientType = RangeGradientType.LeftRight
+            .Ranges("Range2").FillColor = Color.Lime
+            .Ranges("Range2").FillGradientEndColor = Color.Lime
             .Ranges("Range2").StartValue = DC(i)
             .Ranges("Range2").EndValue = 4
 
             .Pointers("Obec").NeedleStyle = NeedleStyle.Style2
             .Pointers("Obec").Width = 9
-            CType(.Pointers("Obec"), PointerBase).Value = DC(i)
+            .Pointers("Obec").Value = DC(i)
 
             .Pointers("Region").NeedleStyle = NeedleStyle.Style2
             .Pointers("Region").Width = 9
-            CType(.Pointers("Region"), PointerBase).Value = DC2(i)
+            .Pointers("Region").Value = DC2(i)
 
             .Pointers("School").NeedleStyle = NeedleStyle.Style2
             .Pointers("School").Width = 9
-            CType(.Pointers("School"), PointerBase).Value = DCS(i)
+            .Pointers("School").Value = DCS(i)
 
-            CType(.Pointers("Obec"), PointerBase).Visible = True
-            CType(.Pointers("Region"), PointerBase).Visible = True
-            CType(.Pointers("School"), PointerBase).Visible = True
+            .Pointers("Obec").Visible = True
+            .Pointers("Region").Visible = True
+            .Pointers("School").Visible = True
         End With
 
         i = 6
@@ -513,37 +513,37 @@ Partial Public Class Strategy3
         MStr6.Text = "เฉลี่ยโรงเรียน1=" + String.Format("{0:0.00}", DCS(i)) + " โรงเรียน2=" + String.Format("{0:0.00}", DC2(i))
         Gauge6.BackColor = IIf(DCS(i) >= DC2(i), Color.Pink, Color.Turquoise)
         With Gauge6.CircularGauges("Default")
-            CType(.Scales("Default"), ScaleBase).Minimum = 0
-            CType(.Scales("Default"), ScaleBase).Maximum = 4
-            CType(.Scales("Default"), ScaleBase).Interval = 0.5
+            .Scales("Default").Minimum = 0
+            .Scales("Default").Maximum = 4
+            .Scales("Default").Interval = 0.5
 
-            CType(.Ranges("Range1"), RangeBase).FillGradientType = RangeGradientType.LeftRight
-            CType(.Ranges("Range1"), RangeBase).FillColor = Color.OrangeRed
-            CType(.Ranges("Range1"), RangeBase).FillGradientEndColor = Color.OrangeRed
+            .Ranges("Range1").FillGradientType = RangeGradientType.LeftRight
+            .Ranges("Range1").FillColor = Color.OrangeRed
+            .Ranges("Range1").FillGradientEndColor = Color.OrangeRed
             .Ranges("Range1").StartValue = 0
             .Ranges("Range1").EndValue = DC(i)
 
-            CType(.Ranges("Range2"), RangeBase).FillGradientType = RangeGradientType.LeftRight
-            CType(.Ranges("Range2"), RangeBase).FillColor = Color.Lime
-            CType(.Ranges("Range2"), RangeBase).FillGradientEndColor = Color.Lime
+            .Ranges("Range2").FillGradientType = RangeGradientType.LeftRight
+            .Ranges("Range2").FillColor = Color.Lime
+            .Ranges("Range2").FillGradientEndColor = Color.Lime
             .Ranges("Range2").StartValue = DC(i)
             .Ranges("Range2").EndValue = 4
 
             .Pointers("Obec").NeedleStyle = NeedleStyle.Style2
             .Pointers("Obec").Width = 9
-            CType(.Pointers("Obec"), PointerBase).Value = DC(i)
+            .Pointers("Obec").Value = DC(i)
 
             .Pointers("Region").NeedleStyle = NeedleStyle.Style2
             .Pointers("Region").Width = 9
-            CType(.Pointers("Region"), PointerBase).Value = DC2(i)
+            .Pointers("Region").Value = DC2(i)
 
             .Pointers("School").NeedleStyle = NeedleStyle.Style2
             .Pointers("School").Width = 9
-            CType(.Pointers("School"), PointerBase).Value = DCS(i)
+            .Pointers("School").Value = DCS(i)
 
-            CType(.Pointers("Obec"), PointerBase).Visible = True
-            CType(.Pointers("Region"), PointerBase).Visible = True
-            CType(.Pointers("School"), PointerBase).Visible = True
+            .Pointers("Obec").Visible = True
+            .Pointers("Region").Visible = True
+            .Pointers("School").Visible = True
 
         End With
 
@@ -554,37 +554,37 @@ Partial Public Class Strategy3
         MStr7.Text = "เฉลี่ยโรงเรียน1=" + String.Format("{0:0.00}", DCS(i)) + " โรงเรียน2=" + String.Format("{0:0.00}", DC2(i))
         Gauge7.BackColor = IIf(DCS(i) >= DC2(i), Color.Pink, Color.Turquoise)
         With Gauge7.CircularGauges("Default")
-            CType(.Scales("Default"), ScaleBase).Minimum = 0
-            CType(.Scales("Default"), ScaleBase).Maximum = 4
-            CType(.Scales("Default"), ScaleBase).Interval = 0.5
+            .Scales("Default").Minimum = 0
+            .Scales("Default").Maximum = 4
+            .Scales("Default").Interval = 0.5
 
-            CType(.Ranges("Range1"), RangeBase).FillGradientType = RangeGradientType.LeftRight
-            CType(.Ranges("Range1"), RangeBase).FillColor = Color.OrangeRed
-            CType(.Ranges("Range1"), RangeBase).FillGradientEndColor = Color.OrangeRed
+            .Ranges("Range1").FillGradientType = RangeGradientType.LeftRight
+            .Ranges("Range1").FillColor = Color.OrangeRed
+            .Ranges("Range1").FillGradientEndColor = Color.OrangeRed
             .Ranges("Range1").StartValue = 0
             .Ranges("Range1").EndValue = DC(i)
 
-            CType(.Ranges("Range2"), RangeBase).FillGradientType = RangeGradientType.LeftRight
-            CType(.Ranges("Range2"), RangeBase).FillColor = Color.Lime
-            CType(.Ranges("Range2"), RangeBase).FillGradientEndColor = Color.Lime
+            .Ranges("Range2").FillGradientType = RangeGradientType.LeftRight
+            .Ranges("Range2").FillColor = Color.Lime
+            .Ranges("Range2").FillGradientEndColor = Color.Lime
             .Ranges("Range2").StartValue = DC(i)
             .Ranges("Range2").EndValue = 4
 
             .Pointers("Obec").NeedleStyle = NeedleStyle.Style2
             .Pointers("Obec").Width = 9
-            CType(.Pointers("Obec"), PointerBase).Value = DC(i)
+            .Pointers("Obec").Value = DC(i)
 
             .Pointers("Region").NeedleStyle = NeedleStyle.Style2
             .Pointers("Region").Width = 9
-            CType(.Pointers("Region"), PointerBase).Value = DC2(i)
+            .Pointers("Region").Value = DC2(i)
 
             .Pointers("School").NeedleStyle = NeedleStyle.Style2
             .Pointers("School").Width = 9
-            CType(.Pointers("School"), PointerBase).Value = DCS(i)
+            .Pointers("School").Value = DCS(i)
 
-            CType(.Pointers("Obec"), PointerBase).Visible = True
-            CType(.Pointers("Region"), PointerBase).Visible = True
-            CType(.Pointers("School"), PointerBase).Visible = True
+            .Pointers("Obec").Visible = True
+            .Pointers("Region").Visible = True
+            .Pointers("School").Visible = True
 
         End With
 
@@ -593,37 +593,37 @@ Partial Public Class Strategy3
         MStr8.Text = "เฉลี่ยโรงเรียน1=" + String.Format("{0:0.00}", DCS(i)) + " โรงเรียน2=" + String.Format("{0:0.00}", DC2(i))
         Gauge8.BackColor = IIf(DCS(i) >= DC2(i), Color.Pink, Color.Turquoise)
         With Gauge8.CircularGauges("Default")
-            CType(.Scales("Default"), ScaleBase).Minimum = 0
-            CType(.Scales("Default"), ScaleBase).Maximum = 4
-            CType(.Scales("Default"), ScaleBase).Interval = 0.5
+            .Scales("Default").Minimum = 0
+            .Scales("Default").Maximum = 4
+            .Scales("Default").Interval = 0.5
 
-            CType(.Ranges("Range1"), RangeBase).FillGradientType = RangeGradientType.LeftRight
-            CType(.Ranges("Range1"), RangeBase).FillColor = Color.OrangeRed
-            CType(.Ranges("Range1"), RangeBase).FillGradientEndColor = Color.OrangeRed
+            .Ranges("Range1").FillGradientType = RangeGradientType.LeftRight
+            .Ranges("Range1").FillColor = Color.OrangeRed
+            .Ranges("Range1").FillGradientEndColor = Color.OrangeRed
             .Ranges("Range1").StartValue = 0
             .Ranges("Range1").EndValue = DC(i)
 
-            CType(.Ranges("Range2"), RangeBase).FillGradientType = RangeGradientType.LeftRight
-            CType(.Ranges("Range2"), RangeBase).FillColor = Color.Lime
-            CType(.Ranges("Range2"), RangeBase).FillGradientEndColor = Color.Lime
+            .Ranges("Range2").FillGradientType = RangeGradientType.LeftRight
+            .Ranges("Range2").FillColor = Color.Lime
+            .Ranges("Range2").FillGradientEndColor = Color.Lime
             .Ranges("Range2").StartValue = DC(i)
             .Ranges("Range2").EndValue = 4
 
             .Pointers("Obec").NeedleStyle = NeedleStyle.Style2
             .Pointers("Obec").Width = 9
-            CType(.Pointers("Obec"), PointerBase).Value = DC(i)
+            .Pointers("Obec").Value = DC(i)
 
             .Pointers("Region").NeedleStyle = NeedleStyle.Style2
             .Pointers("Region").Width = 9
-            CType(.Pointers("Region"), PointerBase).Value = DC2(i)
+            .Pointers("Region").Value = DC2(i)
 
             .Pointers("School").NeedleStyle = NeedleStyle.Style2
             .Pointers("School").Width = 9
-            CType(.Pointers("School"), PointerBase).Value = DCS(i)
+            .Pointers("School").Value = DCS(i)
 
-            CType(.Pointers("Obec"), PointerBase).Visible = True
-            CType(.Pointers("Region"), PointerBase).Visible = True
-            CType(.Pointers("School"), PointerBase).Visible = True
+            .Pointers("Obec").Visible = True
+            .Pointers("Region").Visible = True
+            .Pointers("School").Visible = True
 
         End With
 

@@ -130,7 +130,7 @@ Partial Class ListOneSubj
 
             End If
         End If
-        Chart1.Series("Series1").Points.DataBindXY(myArr, (myNum))
+        Chart1.Series("Series1").Points.DataBindXY(myArr, myNum)
         Chart1.ImageType = Dundas.Charting.WebControl.ChartImageType.Png
         Chart1.AnimationTheme = CType(1, Dundas.Charting.WebControl.AnimationTheme)
         '-----------------------------------
