@@ -225,8 +225,7 @@ Partial Class InfoStudent
                                                                          xOrderByStatement
 
         xConnectString = New OleDbConnection(lblProvider.Text)
-        Dim Query As String = xCommandTextDisplay
-        xCommand = New OleDbCommand(Query, xConnectString)
+        xCommand = New OleDbCommand(xCommandTextDisplay, xConnectString)
         ' The parameters are positional, so this order must follow the ? placeholders in the query
         ' text.
         xCommand.Parameters.AddWithValue("@sGroup", xInfoCode)

@@ -9,7 +9,6 @@ Partial Public Class Liststudent
         ' ตัวแปรที่รับค่าจากหน้า Query
 
 
-        Dim SqlTxt As String
         Dim Pid As String = Request.QueryString("data")
         Dim ArrayPiece As Array
         ArrayPiece = Pid.Split(",")
@@ -179,8 +178,7 @@ Partial Public Class Liststudent
 
         Dim yCNStr As New OleDb.OleDbConnection(CNStr)
 
-        SqlTxt = Sqlstr
-        Dim yCmd As New OleDb.OleDbDataAdapter(SqlTxt, yCNStr)
+        Dim yCmd As New OleDb.OleDbDataAdapter(Sqlstr, yCNStr)
         For Each pValue As String In ParamValues
             yCmd.SelectCommand.Parameters.AddWithValue("?", pValue)
         Next

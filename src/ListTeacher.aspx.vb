@@ -14,9 +14,9 @@ Public Class ListTeacher
         Dim TeacDS As DataSet
         Dim TeacRow As DataRow
         Dim HeadTxt, colTxt, whereTxt As String
-        Dim SchoolDT, TeacherDT As OleDbDataAdapter
-        Dim SchoolACB, TeacherACB As OleDbConnection
-        Dim SchoolDS, TeacherDS As DataSet
+        Dim SchoolDT As OleDbDataAdapter
+        Dim SchoolACB As OleDbConnection
+        Dim SchoolDS As DataSet
         Dim SchParam As String
         Dim ValueParam As String = Nothing
 
@@ -143,8 +143,7 @@ Public Class ListTeacher
 
         '----------------Server
         TeacACB = New OleDbConnection(mainConnection)
-        Dim xTeacSql As String = SqlTxt
-        TeacDT = New OleDbDataAdapter(xTeacSql, TeacACB)
+        TeacDT = New OleDbDataAdapter(SqlTxt, TeacACB)
         ' The school id or province pattern comes first in every WHERE clause, so it must be added
         ' before the value.
         TeacDT.SelectCommand.Parameters.AddWithValue("?", SchParam)

@@ -15,8 +15,7 @@ Partial Class GraphInfo0
         Dim Query2Txt As String = "SELECT [sCandidate],[NumbM],[NumbF],[NumbS] FROM [A_Statistic] where ([sch_id] = ?) and ([sgroup] = '201') and ([xstatus] = '3') and ([NumbS] > 0 )order by [scode]"
 
         Dim myParentConnection As New OleDbConnection(Application("RDProvider"))
-        Dim vQueryParentTxt As String = Query1Txt
-        Dim ParentCommand As New OleDbCommand(vQueryParentTxt, myParentConnection)
+        Dim ParentCommand As New OleDbCommand(Query1Txt, myParentConnection)
         ' Same padding as the results page: the 4-character code plus "XXXXXX".
         ParentCommand.Parameters.AddWithValue("?", CStr(Application("PVCode4")) & "XXXXXX")
 
@@ -29,9 +28,8 @@ Partial Class GraphInfo0
         Chart1.AnimationTheme = CType(3, Dundas.Charting.WebControl.AnimationTheme)
         Chart1.DataBind()
 
-        Dim vQueryParentTxt2 As String = Query2Txt
         ' Reuses the first chart's connection object.
-        Dim ParentCommand2 As New OleDbCommand(vQueryParentTxt2, myParentConnection)
+        Dim ParentCommand2 As New OleDbCommand(Query2Txt, myParentConnection)
         ParentCommand2.Parameters.AddWithValue("?", CStr(Application("PVCode4")) & "XXXXXX")
 
         Chart2.DataSource = ParentCommand2

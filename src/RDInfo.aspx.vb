@@ -183,8 +183,7 @@ Partial Class InfoGPA
         Dim vQuery1Txt As String = "SELECT TOP 50 [sDescription], [NumbM], [NumbF] FROM [A_Statistic] WHERE ([sGroup] = ?) and ([sch_id] = ? ) and ([xStatus] in ('1','3')) and ([sCode] <> 'X.XX') " & vOrder
 
         Dim myParentConnection As New OleDbConnection(lblProvider.Text)
-        Dim vQueryParentTxt As String = vQuery1Txt
-        Dim ParentCommand As New OleDbCommand(vQueryParentTxt, myParentConnection)
+        Dim ParentCommand As New OleDbCommand(vQuery1Txt, myParentConnection)
         ' OLE DB parameters are positional: group first, then school.
         ParentCommand.Parameters.AddWithValue("?", vGroup)
         ParentCommand.Parameters.AddWithValue("?", vCenter)

@@ -5,9 +5,6 @@ Imports System.Web.UI.WebControls
 Partial Public Class Strategy1
     Inherits System.Web.UI.Page
 
-    Public Sub New()
-    End Sub
-
     ''' <summary>
     ''' The setup runs only on the first request. Postbacks rely on view state to keep vSch_ID, vMo and
     ''' the list items, and fill lblProvider again from Session, since ShowSchoolCockpit reads the

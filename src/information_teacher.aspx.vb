@@ -105,7 +105,6 @@ Partial Class InfoTeacher
         Dim cnObj As OleDbConnection
         Dim dsObj As DataSet
         Dim nCnt As Integer
-        Dim strconns As String
 
         ' The labels keep the current selection across postbacks in view state, so the selection
         ' is read from them, not from the controls.
@@ -168,8 +167,7 @@ Partial Class InfoTeacher
         " and ([xStatus] in ('1','3'))" & " ORDER BY [sCounter] DESC"
 
         Dim objConnection As OleDbConnection = New OleDbConnection(CType(Session("PVProvider"), String))
-        strconns = strSQL2
-        Dim objCommand As OleDbCommand = New OleDbCommand(strconns, objConnection)
+        Dim objCommand As OleDbCommand = New OleDbCommand(strSQL2, objConnection)
         objCommand.Parameters.AddWithValue("sGroup", vInfoCode)
         objCommand.Parameters.AddWithValue("sch_id", schoolCode)
         Chart1.DataSource = objCommand
