@@ -99,7 +99,7 @@ Partial Class InfoStudent
         Dim xCommandTextDisplay, xCommandTextCount, xOrderByStatement As String
         Dim xAdapter As OleDbDataAdapter
         Dim xCommand As OleDbCommand
-        Dim xConnectString As OleDb.OleDbConnection
+        Dim xConnectDisplay As OleDb.OleDbConnection
         Dim xConnectCount As OleDb.OleDbConnection
         Dim xDataSetCount As DataSet
         Dim xRowCount As Integer = 0
@@ -224,8 +224,8 @@ Partial Class InfoStudent
                                                                          "and ([xStatus] in ('1','3')) " & _
                                                                          xOrderByStatement
 
-        xConnectString = New OleDbConnection(lblProvider.Text)
-        xCommand = New OleDbCommand(xCommandTextDisplay, xConnectString)
+        xConnectDisplay = New OleDbConnection(lblProvider.Text)
+        xCommand = New OleDbCommand(xCommandTextDisplay, xConnectDisplay)
         ' The parameters are positional, so this order must follow the ? placeholders in the query
         ' text.
         xCommand.Parameters.AddWithValue("@sGroup", xInfoCode)

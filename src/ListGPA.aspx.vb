@@ -51,10 +51,10 @@ Partial Class ListGPA
         '//step2
         Dim cDataCode As String = ""
         Dim cData1Fld As String = ""
-        Dim cPara As String = kData(3).ToString.Substring(0, 4)
-        Dim Idirec As String = kData(3).ToString.Substring(5, 4)
-        If cPara = "0.00" Then
-            cPara = "0.01"
+        Dim cParaFrom As String = kData(3).ToString.Substring(0, 4)
+        Dim cParaTo As String = kData(3).ToString.Substring(5, 4)
+        If cParaFrom = "0.00" Then
+            cParaFrom = "0.01"
         End If
         Select Case kData(1)
             Case "301"
@@ -114,8 +114,8 @@ Partial Class ListGPA
         OleCon = New OleDbConnection(Provider)
         OleDA = New OleDbDataAdapter(fSQL, OleCon)
         OleDA.SelectCommand.Parameters.AddWithValue("?", SchoolKey)
-        OleDA.SelectCommand.Parameters.AddWithValue("?", Val(cPara))
-        OleDA.SelectCommand.Parameters.AddWithValue("?", Val(Idirec))
+        OleDA.SelectCommand.Parameters.AddWithValue("?", Val(cParaFrom))
+        OleDA.SelectCommand.Parameters.AddWithValue("?", Val(cParaTo))
         OleDs = New DataSet()
         OleDA.Fill(OleDs, "cBuff")
         RecCount = OleDs.Tables("cBuff").Rows(0).Item("RecCount")
@@ -142,8 +142,8 @@ Partial Class ListGPA
         OleCon = New OleDbConnection(Provider)
         OleDA = New OleDbDataAdapter(cSQL, OleCon)
         OleDA.SelectCommand.Parameters.AddWithValue("?", SchoolKey)
-        OleDA.SelectCommand.Parameters.AddWithValue("?", Val(cPara))
-        OleDA.SelectCommand.Parameters.AddWithValue("?", Val(Idirec))
+        OleDA.SelectCommand.Parameters.AddWithValue("?", Val(cParaFrom))
+        OleDA.SelectCommand.Parameters.AddWithValue("?", Val(cParaTo))
         OleDs = New DataSet()
         OleDA.Fill(OleDs, "dBuff")
         If OleDs.Tables(0).Rows.Count > 0 Then

@@ -19,7 +19,7 @@ Partial Public Class Liststudent
         Dim ParamValues As New List(Of String)
 
         '----- Part Office Name ----------
-        Dim xCNStr As New OleDbConnection(CNStr)
+        Dim xConn As New OleDbConnection(CNStr)
         Dim xClause As String = ""
         If (ArrayPiece(0).ToString.Substring(4, 6) = "XXXXXX") Then
             Sqlstr = "SELECT top 1 [sch_PROVINCE] as [OfficeName]" &
@@ -34,26 +34,26 @@ Partial Public Class Liststudent
             xClause = "((A_STUDENTS.sch_id) = ?)"
             ParamValues.Add(ArrayPiece(0).ToString)
         End If
-        Dim xCmm As New OleDbDataAdapter(Sqlstr, xCNStr)
+        Dim xCmm As New OleDbDataAdapter(Sqlstr, xConn)
         xCmm.SelectCommand.Parameters.AddWithValue("?", ParamValues(0))
         Dim xDs As New DataSet
         xCmm.Fill(xDs, "myBuff")
         TextStr = TextStr & xDs.Tables("myBuff").Rows(0)("OfficeName").ToString
         xDs = Nothing
-        xCNStr.Close()
-        xCNStr = Nothing
+        xConn.Close()
+        xConn = Nothing
 
         '----- Part Year Name ----------
-        Dim xCNStr2 As New OleDbConnection(CNStr)
+        Dim xConn2 As New OleDbConnection(CNStr)
         Sqlstr = "SELECT top 1 [description]  FROM [A_Code] WHERE [DataCode] = ?"
-        Dim xCmm2 As New OleDbDataAdapter(Sqlstr, xCNStr2)
+        Dim xCmm2 As New OleDbDataAdapter(Sqlstr, xConn2)
         xCmm2.SelectCommand.Parameters.AddWithValue("?", ArrayPiece(1).ToString)
         Dim xDs2 As New DataSet
         xCmm2.Fill(xDs2, "myBuff2")
         TextStr = TextStr & "  " & xDs2.Tables("myBuff2").Rows(0)("description").ToString.Substring(15) & ArrayPiece(3).ToString
         xDs2 = Nothing
-        xCNStr2.Close()
-        xCNStr2 = Nothing
+        xConn2.Close()
+        xConn2 = Nothing
 
         HeaderTxt.Text = Server.HtmlEncode(TextStr & " [" & ArrayPiece(4).ToString & "]")
 
@@ -145,8 +145,8 @@ Partial Public Class Liststudent
             End If
 
         End If
-        Dim xCnStr3 As New OleDbConnection(CNStr)
-        Dim xCmm3 As New OleDbDataAdapter(SqlTxt3, xCnStr3)
+        Dim xConn3 As New OleDbConnection(CNStr)
+        Dim xCmm3 As New OleDbDataAdapter(SqlTxt3, xConn3)
         For Each pValue As String In ParamValues
             xCmm3.SelectCommand.Parameters.AddWithValue("?", pValue)
         Next
@@ -154,8 +154,8 @@ Partial Public Class Liststudent
         xCmm3.Fill(xDs3, "cBuff")
         Dim RecSelect As Integer = xDs3.Tables("cBuff").Rows(0)("RecCount")
         xDs3 = Nothing
-        xCnStr3.Close()
-        xCnStr3 = Nothing
+        xConn3.Close()
+        xConn3 = Nothing
 
         'Fill Data
         If (RecSelect > MaxDisplay) Then
@@ -176,9 +176,9 @@ Partial Public Class Liststudent
         dt.Columns.Add(New DataColumn("cData7", GetType(String)))
         dt.Columns.Add(New DataColumn("cData8", GetType(String)))
 
-        Dim yCNStr As New OleDb.OleDbConnection(CNStr)
+        Dim yConn As New OleDb.OleDbConnection(CNStr)
 
-        Dim yCmd As New OleDb.OleDbDataAdapter(Sqlstr, yCNStr)
+        Dim yCmd As New OleDb.OleDbDataAdapter(Sqlstr, yConn)
         For Each pValue As String In ParamValues
             yCmd.SelectCommand.Parameters.AddWithValue("?", pValue)
         Next
@@ -199,8 +199,8 @@ Partial Public Class Liststudent
             Next
         End If
         yDs = Nothing
-        yCNStr.Close()
-        yCNStr = Nothing
+        yConn.Close()
+        yConn = Nothing
 
         TeacView.DataSource = dt
         TeacView.DataBind()

@@ -14,12 +14,12 @@ Partial Class GraphInfo0
         Dim Query1Txt As String = "SELECT [sCandidate],[NumbM],[NumbF],[NumbS] FROM [A_Statistic] where ([sch_id] = ?) and ([sgroup] = '101') and ([xstatus] = '3') and ([NumbS] > 0 )order by [scode]"
         Dim Query2Txt As String = "SELECT [sCandidate],[NumbM],[NumbF],[NumbS] FROM [A_Statistic] where ([sch_id] = ?) and ([sgroup] = '201') and ([xstatus] = '3') and ([NumbS] > 0 )order by [scode]"
 
-        Dim myParentConnection As New OleDbConnection(Application("RDProvider"))
-        Dim ParentCommand As New OleDbCommand(Query1Txt, myParentConnection)
+        Dim myConnection As New OleDbConnection(Application("RDProvider"))
+        Dim Command1 As New OleDbCommand(Query1Txt, myConnection)
         ' Same padding as the results page: the 4-character code plus "XXXXXX".
-        ParentCommand.Parameters.AddWithValue("?", CStr(Application("PVCode4")) & "XXXXXX")
+        Command1.Parameters.AddWithValue("?", CStr(Application("PVCode4")) & "XXXXXX")
 
-        Chart1.DataSource = ParentCommand
+        Chart1.DataSource = Command1
 
         Chart1.Series.Item("Series1").ValueMemberX = "sCandidate"
         Chart1.Series.Item("Series1").ValueMembersY = "NumbS"
@@ -29,10 +29,10 @@ Partial Class GraphInfo0
         Chart1.DataBind()
 
         ' Reuses the first chart's connection object.
-        Dim ParentCommand2 As New OleDbCommand(Query2Txt, myParentConnection)
-        ParentCommand2.Parameters.AddWithValue("?", CStr(Application("PVCode4")) & "XXXXXX")
+        Dim Command2 As New OleDbCommand(Query2Txt, myConnection)
+        Command2.Parameters.AddWithValue("?", CStr(Application("PVCode4")) & "XXXXXX")
 
-        Chart2.DataSource = ParentCommand2
+        Chart2.DataSource = Command2
 
         Chart2.Series.Item("Series1").ValueMemberX = "sCandidate"
         Chart2.Series.Item("Series1").ValueMembersY = "NumbS"

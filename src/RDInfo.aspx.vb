@@ -16,7 +16,7 @@ Partial Class InfoGPA
 
         Dim vProvider As String = ""
         Dim vCode4 As String = ""
-        Dim vProvinceCode4 As String = ""
+        Dim vProvinceCode As String = ""
         Dim vProvinceName As String = ""
 
         If Not Page.IsPostBack Then
@@ -25,7 +25,7 @@ Partial Class InfoGPA
             ' Application state.
             vProvider = Session("PVProvider")
             vCode4 = Application("PVCode4")
-            vProvinceCode4 = Application("PVCode")
+            vProvinceCode = Application("PVCode")
             vProvinceName = Session("PVName")
 
 
@@ -34,14 +34,14 @@ Partial Class InfoGPA
             ChartHeader.Text = "แผนภูมิจำนวนผลการเรียนนักเรียน"
 
             finformation.Items.Clear()
-            Dim myParentConnection As New OleDbConnection(vProvider)
+            Dim myCodeConnection As New OleDbConnection(vProvider)
             ' DataCode is compared as text, so "< '320'" is a string comparison.
-            Dim vQueryParentTxt As String = "SELECT [description],[DataCode] FROM [A_CODE] where [datagroup] = '3' and [DataCode] < '320' ORDER BY [DataCode]"
-            Dim ParentCommand As New OleDbDataAdapter(vQueryParentTxt, myParentConnection)
+            Dim vQueryCodeTxt As String = "SELECT [description],[DataCode] FROM [A_CODE] where [datagroup] = '3' and [DataCode] < '320' ORDER BY [DataCode]"
+            Dim CodeAdapter As New OleDbDataAdapter(vQueryCodeTxt, myCodeConnection)
             Dim ds As New DataSet
 
-            ParentCommand.Fill(ds, "information")
-            ParentCommand.Dispose()
+            CodeAdapter.Fill(ds, "information")
+            CodeAdapter.Dispose()
 
             Dim dv As DataView
             dv = ds.Tables("information").DefaultView
@@ -57,8 +57,8 @@ Partial Class InfoGPA
 
             ds = Nothing
 
-            myParentConnection.Close()
-            myParentConnection = Nothing
+            myCodeConnection.Close()
+            myCodeConnection = Nothing
 
 
             ' Preselects category 310. vInfoCode is set to the same value next, because
@@ -182,13 +182,13 @@ Partial Class InfoGPA
         ' Unlike the grid query, only rows with xStatus 1 or 3 and at most 50 rows are charted.
         Dim vQuery1Txt As String = "SELECT TOP 50 [sDescription], [NumbM], [NumbF] FROM [A_Statistic] WHERE ([sGroup] = ?) and ([sch_id] = ? ) and ([xStatus] in ('1','3')) and ([sCode] <> 'X.XX') " & vOrder
 
-        Dim myParentConnection As New OleDbConnection(lblProvider.Text)
-        Dim ParentCommand As New OleDbCommand(vQuery1Txt, myParentConnection)
+        Dim myChartConnection As New OleDbConnection(lblProvider.Text)
+        Dim ChartCommand As New OleDbCommand(vQuery1Txt, myChartConnection)
         ' OLE DB parameters are positional: group first, then school.
-        ParentCommand.Parameters.AddWithValue("?", vGroup)
-        ParentCommand.Parameters.AddWithValue("?", vCenter)
+        ChartCommand.Parameters.AddWithValue("?", vGroup)
+        ChartCommand.Parameters.AddWithValue("?", vCenter)
 
-        Chart1.DataSource = ParentCommand
+        Chart1.DataSource = ChartCommand
         Chart1.Series.Item("Series1").ValueMemberX = "sDescription"
         Chart1.Series.Item("Series1").ValueMembersY = "NumbM"
 

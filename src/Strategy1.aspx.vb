@@ -15,24 +15,24 @@ Partial Public Class Strategy1
 
             Dim wProvider As String
             Dim vSchCode, vAOECode As String
-            Dim wSchName As String
+            Dim wProvinceName As String
             wProvider = ""
             vSchCode = ""
             vAOECode = ""
-            wSchName = ""
+            wProvinceName = ""
 
             wProvider = Session("PVProvider")
             ' The 4-character code comes from Application state, so every session sees the same
             ' code. The name and connection string come from each user's Session.
             vSchCode = Application("PVCode4")
             vAOECode = Application("PVCode")
-            wSchName = Session("PVName")
+            wProvinceName = Session("PVName")
             VSchoolCode.Text = vSchCode
-            VSchoolName.Text = "สารสนเทศผลการเรียนเฉลี่ยกลุ่มสาระการเรียนรู้นักเรียนจังหวัด" & wSchName
+            VSchoolName.Text = "สารสนเทศผลการเรียนเฉลี่ยกลุ่มสาระการเรียนรู้นักเรียนจังหวัด" & wProvinceName
 
             lblProvider.Text = wProvider
 
-            LblProvinceName.Text = wSchName
+            LblProvinceName.Text = wProvinceName
 
             'Create School_ID
             vSch_ID.Text = vSchCode & "XXXXXX"
@@ -52,7 +52,7 @@ Partial Public Class Strategy1
             ' schools from the query are added only after DataBind; adding them earlier would lose
             ' them.
             Dim myList1 As New SortedList()
-            myList1.Add(vSch_ID.Text, wSchName)
+            myList1.Add(vSch_ID.Text, wProvinceName)
             'กำหนดชื่อ Combo โรงเรียน
             With Me.fSchool
                 .DataSource = myList1

@@ -20,9 +20,9 @@ Partial Public Class Strategy3
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim ConnS As String = ""
-        Dim ConfigsName As String = ""
-        Dim configqrt As String = ""
-        Dim configsstr As String = ""
+        Dim PVName As String = ""
+        Dim PVCode As String = ""
+        Dim PVCode4 As String = ""
 
         ' Runs only on the first request. Postbacks rebuild nothing here but lblProvider, and rely
         ' on view state to keep the other label texts and dropdown items set below.
@@ -32,17 +32,17 @@ Partial Public Class Strategy3
             ' session, so the label must be filled before any draw. It keeps no view state, so
             ' postbacks fill it again below.
             ConnS = CStr(Session("PVProvider"))
-            configsstr = CStr(Application("PVCode4"))
-            configqrt = CStr(Application("PVCode"))
-            ConfigsName = CStr(Session("PVName"))
-            Me.VSchoolCode.Text = configsstr
+            PVCode4 = CStr(Application("PVCode4"))
+            PVCode = CStr(Application("PVCode"))
+            PVName = CStr(Session("PVName"))
+            Me.VSchoolCode.Text = PVCode4
             Me.lblProvider.Text = ConnS
-            Me.LblProvinceName.Text = ConfigsName
+            Me.LblProvinceName.Text = PVName
             ' Both school lists start on this padded code, e.g. "ABCD" becomes "ABCDXXXXXX".
             ' ShowSchoolCockpit2 builds the same value as the benchmark id, so on first load all
             ' three needles read the same row and every dial gets the Pink background.
-            Me.vSch_ID.Text = configsstr + "XXXXXX"
-            Me.vSch_ID2.Text = configsstr + "XXXXXX"
+            Me.vSch_ID.Text = PVCode4 + "XXXXXX"
+            Me.vSch_ID2.Text = PVCode4 + "XXXXXX"
 
             Dim MyConn As OleDbConnection
             Dim MyCmd As OleDbDataAdapter
@@ -63,7 +63,7 @@ Partial Public Class Strategy3
             ' the DictionaryEntry properties. DataBind must run before the loop below, because
             ' binding replaces any items already in the list.
             Dim schColl As SortedList = New SortedList()
-            schColl.Add(Me.vSch_ID.Text, ConfigsName)
+            schColl.Add(Me.vSch_ID.Text, PVName)
 
             With Me.fSchool
                 .DataSource = schColl
@@ -97,7 +97,7 @@ Partial Public Class Strategy3
 
             '''School2
             Dim schColl2 As SortedList = New SortedList()
-            schColl2.Add(Me.vSch_ID2.Text, ConfigsName)
+            schColl2.Add(Me.vSch_ID2.Text, PVName)
             With Me.fSchool2
                 .DataSource = schColl2
                 .DataTextField = "Value"

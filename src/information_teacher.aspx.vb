@@ -18,20 +18,20 @@ Partial Class InfoTeacher
             Dim dvInfo As DataView
 
             Dim strConnw As String = ""
-            Dim ctSourceCode As String = ""
             Dim PVCode As String = ""
+            Dim PVCode4 As String = ""
             Dim PVName As String = ""
             Dim strSQLw As String
 
             strConnw = CType(Session("PVProvider"), String)
 
-            PVCode = CType(Application("PVCode4"), String)
-            ctSourceCode = CType(Application("PVCode"), String)
+            PVCode4 = CType(Application("PVCode4"), String)
+            PVCode = CType(Application("PVCode"), String)
 
             PVName = CType(Session("PVName"), String)
 
-            VSchoolCode.Text = PVCode
-            VSchoolName.Text = "สารสนเทศบุคลากรครูจังหวัด" & PVName & " [" & PVCode & "]"
+            VSchoolCode.Text = PVCode4
+            VSchoolName.Text = "สารสนเทศบุคลากรครูจังหวัด" & PVName & " [" & PVCode4 & "]"
             ChartHeader.Text = "แผนภูมิจำนวนบุคลากรครู"
 
             finformation.Items.Clear()
@@ -65,7 +65,7 @@ Partial Class InfoTeacher
             Dim strSQL = "SELECT [sch_id],[sch_name] FROM [A_SchoolInformation] WHERE [sch_id] like ? order by [sch_id]"
             Dim objCommand = New OleDbDataAdapter(strSQL, objConnection)
             ' The prefix match lists every school whose sch_id starts with the province code.
-            objCommand.SelectCommand.Parameters.AddWithValue("sch_id", PVCode & "%")
+            objCommand.SelectCommand.Parameters.AddWithValue("sch_id", PVCode4 & "%")
             Dim objDataSet = New DataSet
             objCommand.Fill(objDataSet, "School")
 

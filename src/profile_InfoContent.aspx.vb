@@ -50,15 +50,15 @@ Partial Class InfoContent
             MyDataAdapter.Dispose()
 
             ' Populate the DropDownList Control with some text and value pairs.  
-            Dim alGenres As New SortedList()
+            Dim alSchools As New SortedList()
             ' The area-wide entry goes in first, so it sits at index 0 ahead of every school. Its
             ' key is the four-character code plus "XXXXXX". The SortedList yields DictionaryEntry
             ' items, whose Key and Value properties become the item value and text.
-            alGenres.Add(vSch_ID.Text, Pname)
+            alSchools.Add(vSch_ID.Text, Pname)
 
             ' Bind the DropDownList Control.  
             With fSchool
-                .DataSource = alGenres
+                .DataSource = alSchools
                 .DataTextField = "Value"
                 .DataValueField = "Key"
                 ' DataBind replaces the list's items with the bound source, so it must run before
@@ -71,10 +71,10 @@ Partial Class InfoContent
             If MyDataSet.Tables(0).Rows.Count > 0 Then
                 Dim drow As DataRow
                 For Each drow In MyDataSet.Tables(0).Rows
-                    Dim strໂຮງຮຽນ As String = drow("sch_name").ToString()
+                    Dim strSchName As String = drow("sch_name").ToString()
                     Dim strSchCode As String = drow("sch_id").ToString()
-                    Dim lstໂຮງຮຽນ As New ListItem(strໂຮງຮຽນ, strSchCode)  '('DropDown Display Text' , 'DropDown Value')  
-                    fSchool.Items.Add(lstໂຮງຮຽນ)  '<-- Add to ddl  
+                    Dim lstSchool As New ListItem(strSchName, strSchCode)  '('DropDown Display Text' , 'DropDown Value')  
+                    fSchool.Items.Add(lstSchool)  '<-- Add to ddl  
                 Next
             End If
             ' FindByValue returns the first item with that value, and the area entry was added
