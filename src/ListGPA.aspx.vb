@@ -48,7 +48,6 @@ Partial Class ListGPA
         OleCon.Close()
         OleCon = Nothing
         HeaderTxt.Text = Server.HtmlEncode(HeaderString & " [" & kData(4).ToString & "]")
-        '//step2
         Dim cDataCode As String = ""
         Dim cData1Fld As String = ""
         Dim cParaFrom As String = kData(3).ToString.Substring(0, 4)

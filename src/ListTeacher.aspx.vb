@@ -72,7 +72,7 @@ Public Class ListTeacher
         ' Query-string fields go into this label, so the whole header is HTML-encoded.
         HeaderTxt.Text = Server.HtmlEncode(HeadTxt & " [" & myQS(4).ToString & "]")
 
-        '------------查欄位 , 選項
+        '------------ Column of the category
         Select Case myQS(1)
             Case "101"
                 colTxt = "A_TEACHERS.XContent"
